@@ -9,7 +9,7 @@ Public Class FrmVisor
     Private Extra As String
     Private Nombre_Cliente As String
     Private Sub CmdGuardar_Click(sender As Object, e As EventArgs) Handles CmdGuardar.Click
-        My.Settings.Acceso_FTP = Trim(TxtOrigen.Text)
+        My.Settings.Acceso_FTP = Trim(TxtGrupo.Text)
         My.Settings.Sucursal = Trim(TxtSucursal.Text)
         My.Settings.Cadena = Trim(TxtConexion.Text)
 
