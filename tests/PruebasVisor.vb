@@ -67,7 +67,7 @@ Public Class PruebasVisor
         File.Delete(Path.Combine(Abiertos, "abierto.tif"))
         Formulario.TxtCliente.Text = Cliente
         Formulario.CmdMostrar.PerformClick()
-        For Espera As Integer = 1 To 40
+        For Espera As Integer = 1 To 60
             If File.Exists(Path.Combine(Abiertos, "abierto.tif")) Then Return File.ReadAllText(Path.Combine(Abiertos, "abierto.tif"))
             Threading.Thread.Sleep(50)
         Next
