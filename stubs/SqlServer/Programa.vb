@@ -33,7 +33,7 @@ Module Programa
                     Select Case Tipo
                         Case &H12 ' PRELOGIN: VERSION and ENCRYPTION = ENCRYPT_NOT_SUP
                             Envia(Red, {0, 0, 11, 0, 6, 1, 0, 17, 0, 1, &HFF, 15, 0, 7, &HD0, 0, 0, 2})
-                        Case &H10 ' LOGIN7
+                        Case &H10 ' LOGIN7: LOGINACK, the collation SqlClient sends its text with, DONE
                             Base.Open()
                             Envia(Red, Respuesta(AddressOf LoginAck))
                         Case &H1 ' SQL batch
@@ -108,14 +108,9 @@ Module Programa
             L.ReadByte()
             Dim Valor As Object = Nothing
             Select Case L.ReadByte()
-                Case &H26 ' INTN
+                Case &H26 ' INTN of 4 bytes (Int), or NULL
                     L.ReadByte()
-                    Select Case L.ReadByte()
-                        Case 1 : Valor = L.ReadByte()
-                        Case 2 : Valor = L.ReadInt16()
-                        Case 4 : Valor = L.ReadInt32()
-                        Case 8 : Valor = L.ReadInt64()
-                    End Select
+                    If L.ReadByte() = 4 Then Valor = L.ReadInt32()
                 Case &HE7 ' NVARCHAR
                     L.ReadUInt16() : L.ReadBytes(5)
                     Dim Bytes As UShort = L.ReadUInt16()
