@@ -39,7 +39,7 @@ Module Programa
                         Case &H1 ' SQL batch
                             Dim Lector As New BinaryReader(New MemoryStream(Datos), Encoding.Unicode)
                             Lector.ReadBytes(Lector.ReadInt32() - 4)
-                            Envia(Red, Respuesta(Sub(W) Ejecuta(W, Base, Encoding.Unicode.GetString(Lector.ReadBytes(Datos.Length - 4)), {})))
+                            Envia(Red, Respuesta(Sub(W) Ejecuta(W, Base, Encoding.Unicode.GetString(Lector.ReadBytes(Datos.Length)), {})))
                         Case &H3 ' RPC
                             Envia(Red, Respuesta(Sub(W) Rpc(W, Base, Datos)))
                     End Select
