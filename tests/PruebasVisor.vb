@@ -14,13 +14,14 @@ Public Class PruebasVisor
 
     Private Const Clave As String = "<clave-de-cifrado>"
     Private Shared ReadOnly Abiertos As String = Path.Combine(Path.GetTempPath(), "visor-abiertos")
+    Private Shared ReadOnly Abierto As String = Path.Combine(Abiertos, "abierto.tif")
     Private ReadOnly Mensajes As New List(Of String)
     Private WithEvents Reloj As New Timer With {.Interval = 50, .Enabled = True}
     Private Formulario As FrmVisor
 
     Shared Sub New()
         Directory.CreateDirectory(Abiertos)
-        File.WriteAllText(Path.Combine(Abiertos, "xdg-open"), "#!/bin/sh" & vbLf & "cp ""$1"" """ & Abiertos & "/abierto.tif""" & vbLf)
+        File.WriteAllText(Path.Combine(Abiertos, "xdg-open"), "#!/bin/sh" & vbLf & "cp ""$1"" """ & Abierto & """" & vbLf)
         System.Diagnostics.Process.Start("chmod", "+x " & Path.Combine(Abiertos, "xdg-open")).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", Abiertos & ":" & Environment.GetEnvironmentVariable("PATH"))
         ' Group 7 and 9 share Centro_Origen 1; group 8 points at a port with no server.
@@ -28,9 +29,10 @@ Public Class PruebasVisor
         Ejecuta(Acceso, 7, 1, 1, 2121)
         Ejecuta(Acceso, 9, 1, 2, 2122)
         Ejecuta(Acceso, 8, 2, 3, 2129)
-        For Each Cliente As String In {"101|Juan Perez", "102|Ana Lopez", "103|Luis Diaz"}
-            Ejecuta("INSERT INTO erp_cie.clientes VALUES (@p0, @p1)", CInt(Cliente.Split("|"c)(0)), Cliente.Split("|"c)(1))
-            Ejecuta("INSERT INTO expedientes (imagen, cliente, fecha_creacion) VALUES (@p0, @p1, now())", "/" & Cliente.Split("|"c)(0) & ".tif", CInt(Cliente.Split("|"c)(0)))
+        Dim Nombres As String() = {"Juan Perez", "Ana Lopez", "Luis Diaz"}
+        For I As Integer = 0 To Nombres.Length - 1
+            Ejecuta("INSERT INTO erp_cie.clientes VALUES (@p0, @p1)", 101 + I, Nombres(I))
+            Ejecuta("INSERT INTO expedientes (imagen, cliente, fecha_creacion) VALUES (@p0, @p1, now())", "/" & (101 + I) & ".tif", 101 + I)
         Next
         File.WriteAllText(Path.Combine(Environment.GetEnvironmentVariable("VISOR_FTP1"), "101.tif"), "II*" & vbNullChar & "101")
         File.WriteAllText(Path.Combine(Environment.GetEnvironmentVariable("VISOR_FTP2"), "102.tif"), "II*" & vbNullChar & "102")
@@ -54,21 +56,20 @@ Public Class PruebasVisor
         Next
     End Sub
 
-    Private Function Abre(Optional Acceso As String = "7", Optional Cadena As String = Nothing) As FrmVisor
+    Private Sub Abre(Optional Acceso As String = "7", Optional Cadena As String = Nothing)
         Ajustes.Default.Cadena = If(Cadena, Encrypta(Environment.GetEnvironmentVariable("VISOR_SQL"), Clave))
         Ajustes.Default.Acceso_FTP = Acceso
         Formulario = New FrmVisor
         Formulario.Show()
-        Return Formulario
-    End Function
+    End Sub
 
     ''' <summary>Looks up a customer; returns what xdg-open was given to open, or Nothing.</summary>
     Private Function Busca(Cliente As String) As String
-        File.Delete(Path.Combine(Abiertos, "abierto.tif"))
+        File.Delete(Abierto)
         Formulario.TxtCliente.Text = Cliente
         Formulario.CmdMostrar.PerformClick()
         For Espera As Integer = 1 To 60
-            If File.Exists(Path.Combine(Abiertos, "abierto.tif")) Then Return File.ReadAllText(Path.Combine(Abiertos, "abierto.tif"))
+            If File.Exists(Abierto) Then Return File.ReadAllText(Abierto)
             Threading.Thread.Sleep(50)
         Next
         Return Nothing
